@@ -32,8 +32,8 @@ Public Class DF_EMAIL
             Dim m As System.Net.Mail.MailMessage
             Dim sc As System.Net.Mail.SmtpClient
 
-            ' The constructor parses strFrom and strTo, and a malformed address throws
-            ' FormatException, which is reported below.
+            ' The constructor parses strFrom and strTo: a malformed address throws
+            ' FormatException and an empty one ArgumentException, which are reported below.
             m = _
                 New System.Net.Mail.MailMessage(strFrom, strTo, strSubject, strBody)
             ' Create a new SmtpMail object for use in relaying the message
@@ -50,7 +50,7 @@ Public Class DF_EMAIL
 
             ' strAddAddress is a semicolon-separated list, and every part goes to Bcc. An empty
             ' entry, such as one from a trailing semicolon, makes Add throw ArgumentException,
-            ' which this method does not catch.
+            ' which is reported below.
             If strAddAddress.Length > 0 Then
                 Dim strAddAddress_Array() As String = strAddAddress.Split(";")
                 For Each strEmail As String In strAddAddress_Array
@@ -89,7 +89,7 @@ Public Class DF_EMAIL
             End If
 
             Return True
-        Catch ex As FormatException
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is ArgumentException
             ' The report context joins server, recipient, sender and attachment path with "|".
             DF.fnErrorReportNcontrol("DF_EMAIL:fnSendMail", _
                                     ex, _
