@@ -24,12 +24,11 @@ Public Class frmAutoUpdater
                 Dim blnExcute As Boolean = False
 
                 For Each fFile As String In System.IO.Directory.GetFiles(sBasePath)
-                    fFile = fFile.ToUpper
                     blnExcute = False
 
-                    If fFile.Length > 3 AndAlso InStr(Microsoft.VisualBasic.Right(fFile, 4), ".EXE") Then
+                    If fFile.Length > 3 AndAlso InStr(Microsoft.VisualBasic.Right(fFile, 4).ToUpper, ".EXE") Then
                         blnExcute = True
-                    ElseIf fFile.Length > 20 AndAlso InStr(Microsoft.VisualBasic.Right(fFile, 20), "NCONTROLLIBRARY3.DLL") Then
+                    ElseIf fFile.Length > 20 AndAlso InStr(Microsoft.VisualBasic.Right(fFile, 20).ToUpper, "NCONTROLLIBRARY3.DLL") Then
                         blnExcute = True
                     End If
 
