@@ -23,13 +23,13 @@ Public Class JobTests
         Using run As New UpdaterRun
             run.AddRow("Data", "F", "", "", "2026-01-01")
             run.AddRow("a.txt", "txt", ".", "1.0", "2026-01-01", strContent:="served a")
-            run.AddRow("b.bin", "bin", "Data", "1.0", "2026-01-01", strContent:=New String("b"c, 300000))
+            run.AddRow("b.bin", "bin", "Data", "1.0", "2026-01-01", strContent:=New String("b"c, 1500000))  ' 1,465 KB: FormatComma and CInt
             run.Start("TEST", "start.sh")
 
             Assert.True(UpdaterRun.WaitFor(AddressOf run.Exited, Done))
             Assert.Equal("-A", run.Program())
             Assert.Equal("served a", File.ReadAllText(run.Path("a.txt")))
-            Assert.Equal(300000, New FileInfo(run.Path("Data/b.bin")).Length)
+            Assert.Equal(1500000, New FileInfo(run.Path("Data/b.bin")).Length)
             Assert.Empty(Directory.GetFiles(run.Path("Update")))
             Assert.False(File.Exists(run.Path("ErrorReports.log")))
         End Using
