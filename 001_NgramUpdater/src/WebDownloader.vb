@@ -1,6 +1,6 @@
 ''' <summary>
-''' 업데이트 파일을 프로그램 폴더의 Update 폴더로 내려받는다.
-''' 블록마다 Application.DoEvents 로 화면(진행 막대, 크기)이 갱신되게 한다.
+''' 업데이트 파일을 프로그램 폴더의 Update 폴더로 내려받는다 (업데이트 스레드에서).
+''' 받은 크기는 화면의 Timer_Display 가 fnGetFileSize, fnGetAllFileSize 로 읽는다.
 ''' </summary>
 Public Class WebDownloader
     Private lngFileBytes As Long = 0      '현재 파일의 받은 크기
@@ -21,7 +21,6 @@ Public Class WebDownloader
                     output.Write(buffer, 0, intRead)
                     lngFileBytes += intRead
                     lngAllBytes += intRead
-                    Application.DoEvents()
                     intRead = input.Read(buffer, 0, buffer.Length)
                 Loop
             End Using

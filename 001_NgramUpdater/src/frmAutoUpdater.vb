@@ -34,7 +34,7 @@ Public Class frmAutoUpdater
 
                     If blnExcute AndAlso IO.File.Exists(fFile) Then
                         Try
-                            If IO.File.GetAttributes(fFile) = IO.FileAttributes.ReadOnly Then
+                            If (IO.File.GetAttributes(fFile) And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly Then
                                 IO.File.SetAttributes(fFile, IO.FileAttributes.Normal)
                             End If
                             IO.File.Delete(fFile)
@@ -159,14 +159,14 @@ Public Class frmAutoUpdater
             If Not FILE_INFO.Exists Then
                 Call WriteList(strPath, strVersion, strName, strSize)
             Else
-                If FILE_INFO.Attributes = FileAttributes.ReadOnly Then
+                If (FILE_INFO.Attributes And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                     FILE_INFO.Attributes = FileAttributes.Normal
                 End If
 
                 strCompareVersion = FileVersionInfo.GetVersionInfo(FILE_INFO.FullName).FileVersion
                 dateCompareModifyDate = FILE_INFO.LastWriteTime
 
-                If strVersion > strCompareVersion And (strType = "exe" Or strType = "dll") Then
+                If (strType = "exe" Or strType = "dll") AndAlso New Version(strVersion) > New Version(If(strCompareVersion, "0.0")) Then
                     Call WriteList(strPath, strVersion, strName, strSize)
                 ElseIf strDate > dateCompareModifyDate And strType <> "exe" And strType <> "dll" Then
                     Call WriteList(strPath, strVersion, strName, strSize)
@@ -227,8 +227,9 @@ Public Class frmAutoUpdater
     End Sub
 
     Private Sub SmartUpdateStart()
+        '다운로드는 이 백그라운드 스레드에서, 화면 변경은 Me.Invoke 로 UI 스레드에서 한다
         Dim ui As New sbUpdateInfo(AddressOf SmartUpdateUpdate)
-        Me.Invoke(ui)
+        ui.Invoke()
     End Sub
 
     Private Sub SmartUpdateUpdate()
@@ -239,38 +240,46 @@ Public Class frmAutoUpdater
         Dim intSize As Integer = 0
 
         Try
-            Me.lblMent.Text = "업데이트 준비중입니다."
-            Me.Timer_Display.Start()
+            Me.Invoke(New sbUpdateInfo(Sub()
+                                           Me.lblMent.Text = "업데이트 준비중입니다."
+                                           Me.Timer_Display.Start()
+                                       End Sub))
 
             For Each lvItem As ListViewItem In Me.lvUpdateFiles.Items
-                intCount += 1
-                lvItem.ImageIndex = 1
-                lvItem.Font = New Font("굴림", 9, FontStyle.Bold)
+                Me.Invoke(New sbUpdateInfo(Sub()
+                                               intCount += 1
+                                               lvItem.ImageIndex = 1
+                                               lvItem.Font = New Font("굴림", 9, FontStyle.Bold)
 
-                strName = lvItem.SubItems.Item(0).Text
-                strPath = lvItem.SubItems.Item(2).Text
-                intSize = CInt((lvItem.SubItems.Item(3).Text).ToString.Replace("KB", "").ToString)
+                                               strName = lvItem.SubItems.Item(0).Text
+                                               strPath = lvItem.SubItems.Item(2).Text
+                                               intSize = CInt((lvItem.SubItems.Item(3).Text).ToString.Replace("KB", "").ToString)
 
-                Me.lblMent.Text = strName & "을(를) 다운로드 중입니다. (" & intCount & "/" & Me.lvUpdateFiles.Items.Count & ")"
-                Me.lblFileSize.Text = "0"
+                                               Me.lblMent.Text = strName & "을(를) 다운로드 중입니다. (" & intCount & "/" & Me.lvUpdateFiles.Items.Count & ")"
+                                               Me.lblFileSize.Text = "0"
 
-                Me.pgbFile.Value = 0
-                Me.pgbFile.Maximum = intSize
+                                               Me.pgbFile.Value = 0
+                                               Me.pgbFile.Maximum = intSize
+                                           End Sub))
 
                 wd.fnDownLoad(Me.DownloadPath, strName)
                 sbFileMove(strPath, strName)
-                lvItem.ImageIndex = 2
-                lvItem.Font = New Font("굴림", 9)
+                Me.Invoke(New sbUpdateInfo(Sub()
+                                               lvItem.ImageIndex = 2
+                                               lvItem.Font = New Font("굴림", 9)
+                                           End Sub))
 
                 System.Threading.Thread.Sleep(500)
             Next
 
-            Me.Timer_Display.Stop()
+            Me.Invoke(New sbUpdateInfo(Sub()
+                                           Me.Timer_Display.Stop()
 
-            pgbFile.Refresh()
-            pgbAll.Refresh()
+                                           pgbFile.Refresh()
+                                           pgbAll.Refresh()
 
-            lblMent.Text = "업데이트가 완료되었습니다."
+                                           lblMent.Text = "업데이트가 완료되었습니다."
+                                       End Sub))
             EndUpdateProcess()
         Catch ex As Exception
             ErrorReports(Me.Text, ex)
@@ -286,7 +295,7 @@ Public Class frmAutoUpdater
         Dim strProcessName As String = ""
 
         Try
-            Me.lblMent.Text = "업데이트 파일 적용 중입니다."
+            Me.Invoke(New sbUpdateInfo(Sub() Me.lblMent.Text = "업데이트 파일 적용 중입니다."))
 
             If Not IsInsideFolder(System.Windows.Forms.Application.StartupPath, strToPath & strName) _
                 OrElse Not IsInsideFolder(System.Windows.Forms.Application.StartupPath & "\Update", strFromPath & strName) Then
@@ -301,7 +310,7 @@ Public Class frmAutoUpdater
                 If ps.Length > 0 Then
                     ps(0).Kill()
                     ps(0).WaitForExit(5000)
-                    Do While ps(0).HasExited = False Or Cnt < 5
+                    Do While ps(0).HasExited = False And Cnt < 5
                         Threading.Thread.Sleep(500)
                         Cnt += 1
                     Loop

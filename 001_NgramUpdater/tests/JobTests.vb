@@ -20,13 +20,22 @@ Public Class JobTests
 
     <Fact>
     Public Sub UpdateMovesEachFileToItsLocationAndStartsTheProgram()
+        ' A process named like holder.txt that stays after Kill (a zombie): the move waits for it, and the window answers a click meanwhile.
+        Dim holder As Process = Process.Start("python3", "-c ""import os,time;os.fork() or os.write(os.open('/proc/self/comm',1),b'holder') and os._exit(0);time.sleep(99)""")
         Using run As New UpdaterRun
             run.AddRow("Data", "F", "", "", "2026-01-01")
             run.AddRow("a.txt", "txt", ".", "1.0", "2026-01-01", strContent:="served a")
             run.AddRow("b.bin", "bin", "Data", "1.0", "2026-01-01", strContent:=New String("b"c, 1500000))  ' 1,465 KB: FormatComma and CInt
+            run.AddRow("holder.txt", "txt", ".", "1.0", "2026-01-01", strContent:="served holder")
             run.Start("TEST", "start.sh")
 
+            Assert.True(UpdaterRun.WaitFor(Function() File.Exists(run.Path("Data/b.bin")), Done))
+            Threading.Thread.Sleep(1000)                ' past the pause after b.bin, into the wait for holder
+            Process.Start("xdotool", $"mousemove --window {UpdaterRun.Window("자동 업데이터").Split(" "c)(0)} 300 100 click 1").WaitForExit()
+            Assert.True(UpdaterRun.WaitFor(Function() run.StandardError.Contains("SendMessageA"), 2))
             Assert.True(UpdaterRun.WaitFor(AddressOf run.Exited, Done))
+            Assert.Equal("served holder", File.ReadAllText(run.Path("holder.txt")))
+            holder.Kill()
             Assert.Equal("-A", run.Program())
             Assert.Equal("served a", File.ReadAllText(run.Path("a.txt")))
             Assert.Equal(1500000, New FileInfo(run.Path("Data/b.bin")).Length)

@@ -28,10 +28,10 @@ Public Class DF_EMAIL
     End Function
 
     Public Shared Function fnSendMail(ByVal strPopServerURL As String, ByVal intPort As Integer, ByVal strUserID As String, ByVal strUserPWD As String, ByVal strTo As String, ByVal strAddAddress As String, ByVal strFrom As String, ByVal strSubject As String, ByVal strBody As String, ByVal strAttach As String, ByVal isBatch As Boolean) As Boolean
-        Try
-            Dim m As System.Net.Mail.MailMessage
-            Dim sc As System.Net.Mail.SmtpClient
+        Dim m As System.Net.Mail.MailMessage = Nothing
+        Dim sc As System.Net.Mail.SmtpClient = Nothing
 
+        Try
             ' The constructor parses strFrom and strTo: a malformed address throws
             ' FormatException and an empty one ArgumentException, which are reported below.
             m = _
@@ -104,6 +104,10 @@ Public Class DF_EMAIL
                                     strTo & "|" & strFrom & "|" & _
                                     strAttach)
             Return False
+        Finally
+            ' Disposing the attachments closes their files (Mono's MailMessage.Dispose leaves them open).
+            If m IsNot Nothing Then m.Attachments.Dispose() : m.Dispose()
+            If sc IsNot Nothing Then sc.Dispose()
         End Try
     End Function
 
@@ -112,8 +116,8 @@ Public Class DF_EMAIL
     ''' exception into False.
     ''' </summary>
     Public Shared Function fnSendMailByGmail(ByVal strTo As String, ByVal strAddAddress As String, ByVal strFrom As String, ByVal strSubject As String, ByVal strBody As String, ByVal strAttach As String) As Boolean
-        Dim sendMail As System.Net.Mail.MailMessage
-        Dim smtpMail As System.Net.Mail.SmtpClient
+        Dim sendMail As System.Net.Mail.MailMessage = Nothing
+        Dim smtpMail As System.Net.Mail.SmtpClient = Nothing
 
         Try
             sendMail =
@@ -121,8 +125,8 @@ Public Class DF_EMAIL
             ' Create a new SmtpMail object for use in relaying the message
             smtpMail = New System.Net.Mail.SmtpClient
 
-            smtpMail.Port = 465 '반드시 465
-            smtpMail.DeliveryMethod = System.Net.Mail.SmtpDeliveryMethod.SpecifiedPickupDirectory
+            smtpMail.Port = 587 'SmtpClient 의 EnableSsl 은 STARTTLS 라서 465(암시적 TLS)가 아닌 587
+            smtpMail.DeliveryMethod = System.Net.Mail.SmtpDeliveryMethod.Network
             smtpMail.Credentials = _
                 New System.Net.NetworkCredential("web@sender.example", "PASSWORD_PLACEHOLDER")
             'smtp.gmail.com 으로 SMTP서버 사용
@@ -172,6 +176,9 @@ Public Class DF_EMAIL
                                     strTo & "|" & strFrom & "|" & _
                                     strAttach)
             Return False
+        Finally
+            If sendMail IsNot Nothing Then sendMail.Attachments.Dispose() : sendMail.Dispose()
+            If smtpMail IsNot Nothing Then smtpMail.Dispose()
         End Try
     End Function
 

@@ -63,6 +63,7 @@ Public Module DF_SOUND
             ' count. The running loop plays the new file on its next repeat, but its repeat count
             ' was fixed when the loop started.
             If PlayStatus = False Then
+                PlayStatus = True
                 MyThread.Start()
             End If
         Catch ex As Exception
@@ -74,12 +75,15 @@ Public Module DF_SOUND
     '--------------------------------------------------------------------""
     Public Sub StopEffect()
         Try
+            ' While a sound plays, a Nothing name stops it, and SoundOut raises PlayerStop when its
+            ' loop ends.
             If PlayStatus Then
                 PlayStatus = False
-                Dim intPlay As String = ""
-                PlaySound(intPlay, SND_NOSTOP)
+                Dim intPlay As String = Nothing
+                PlaySound(intPlay, 0)
+            Else
+                RaiseEvent PlayerStop()
             End If
-            RaiseEvent PlayerStop()
         Catch ex As Exception
         End Try
     End Sub
@@ -100,6 +104,7 @@ Public Module DF_SOUND
                 ' on a background thread. A count of zero or less plays nothing but still raises
                 ' PlayerStop.
                 For i = 1 To intRepeatCount
+                    If PlayStatus = False Then Exit For 'StopEffect
                     PlaySound(CurrentFileName, SND_NODEFAULT Or SND_FILENAME)
                 Next
             Else
@@ -108,10 +113,10 @@ Public Module DF_SOUND
             End If
 
             ' This runs on the worker thread, so Windows Forms handlers must marshal to the UI
-            ' thread. PlayStatus is still True while the handlers run.
-            RaiseEvent PlayerStop()
-
+            ' thread. PlayStatus is already False while the handlers run.
             PlayStatus = False '사운드 파일 플레이 중지
+
+            RaiseEvent PlayerStop()
         Catch ex As Exception
         End Try
     End Sub

@@ -173,8 +173,6 @@ Public Class NControlMiniButton
         End If
         ' The pressed image stays until MouseUp or MouseLeave puts the normal image back.
         Me.BackgroundImage = Me.imgButtonsClick.Images(Buttons)
-
-        ButtonClick(sender, e)
     End Sub
 
     Private Sub NControlMiniButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp

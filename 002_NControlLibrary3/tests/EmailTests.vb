@@ -26,6 +26,7 @@ Public Class EmailTests
         Assert.Matches("(?i)Content-Type: text/html; charset=utf-8", mail.Data)
         Assert.Contains("filename=" & IO.Path.GetFileName(attachment), mail.Data)
         Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("attached text")), mail.Data)
+        IO.File.WriteAllText(attachment, "")        ' the attachment is closed
     End Sub
 
     <Fact>
@@ -51,7 +52,8 @@ Public Class EmailTests
     Public Sub SmtpFailureReturnsFalseAndIsRecorded()
         Dim intLength As Integer = ErrorLog().Length
 
-        Assert.False(Send("to@example.com", "", "", True, FreePort()))
+        Assert.False(Send("to@example.com", "", attachment, True, FreePort()))
+        IO.File.WriteAllText(attachment, "")
 
         Assert.Contains("DF_EMAIL:fnSendMail", ErrorLog().Substring(intLength))
     End Sub
@@ -64,12 +66,7 @@ Public Class EmailTests
     End Sub
 
     <Fact>
-    Public Sub GmailVariantFailsAtItsUnsetPickupDirectoryAndChecksAddresses()
-        Dim intLength As Integer = ErrorLog().Length
-
-        Assert.False(DF_EMAIL.fnSendMailByGmail("to@example.com", "", "from@example.com", "s", "b", ""))
-        Assert.Contains("DF_EMAIL:fnSendMail", ErrorLog().Substring(intLength))
-
+    Public Sub GmailVariantChecksAddresses()
         Dim titles As List(Of String) = CloseMessageBoxes(Sub() Assert.False(DF_EMAIL.fnSendMailByGmail("to@localhost", "", "from@example.com", "s", "b", "")))
         Assert.Equal({"Email주소"}, titles)
     End Sub

@@ -46,7 +46,7 @@ Public Class MiniButtonTests
         Using form As New Form
             Dim btn As NControlMiniButton = NewButton(form)
             btn.ButtonType2 = NControlMiniButton.ButonTypeText.TypeModify
-            Raise(btn, "OnMouseDown", Press)
+            Raise(btn, "OnClick", EventArgs.Empty)
             Assert.Equal(0, clicks)                       ' nothing before Load
             form.Show()
             Application.DoEvents()
@@ -56,11 +56,12 @@ Public Class MiniButtonTests
             Assert.Equal(ColorOf(0, 9), Shown(btn))
             Raise(btn, "OnMouseEnter", EventArgs.Empty)
             Assert.Equal(ColorOf(2, 9), Shown(btn))
-            Raise(btn, "OnMouseDown", Press)
+            Raise(btn, "OnMouseDown", Press)            ' a mouse click: down, click, up
             Assert.Equal(ColorOf(3, 9), Shown(btn))
-            Assert.Equal(1, clicks)
+            Raise(btn, "OnClick", EventArgs.Empty)
             Raise(btn, "OnMouseUp", Press)
             Assert.Equal(ColorOf(0, 9), Shown(btn))
+            Assert.Equal(1, clicks)
 
             Member(Of Button)(btn, "btnHiddenButton").PerformClick()
             Raise(Member(Of Label)(btn, "btnFocus"), "OnClick", EventArgs.Empty)
@@ -84,6 +85,7 @@ Public Class MiniButtonTests
             Assert.Equal(ColorOf(1, 3), Shown(btn))
             Raise(btn, "OnMouseEnter", EventArgs.Empty)
             Raise(btn, "OnMouseDown", Press)
+            Raise(btn, "OnClick", EventArgs.Empty)
             Raise(Member(Of Label)(btn, "btnFocus"), "OnClick", EventArgs.Empty)
             Assert.Equal(ColorOf(1, 3), Shown(btn))
             Assert.Equal(0, clicks)

@@ -65,5 +65,16 @@ Public Class SoundTests
         DF_SOUND.StopEffect()
 
         Assert.True(stops.Wait(0))
+
+        ' While a sound plays: it stops, and so do the repeats left.
+        Dim output As String = StandardError(Sub()
+                                                 DF_SOUND.fnPlayEffect(file, 3)
+                                                 Threading.Thread.Sleep(100)
+                                                 DF_SOUND.StopEffect()
+                                                 Assert.True(stops.Wait(5000))
+                                                 Threading.Thread.Sleep(1000)
+                                             End Sub)
+        Assert.Contains("winmm stand-in: stop", output)
+        Assert.Equal(1, output.Split({"winmm stand-in: play"}, StringSplitOptions.None).Length - 1)
     End Sub
 End Class
