@@ -99,7 +99,7 @@ Public Module DF_SOUND
             ' The device is checked again on the worker thread, so the Beep branch runs only if
             ' the device disappears after fnPlayEffect checked it.
             If IsSoundSupported() Then
-                PlayStatus = True
+                ' fnPlayEffect set PlayStatus before starting this thread.
                 ' Without SND_ASYNC each call blocks until the file ends, which is why this runs
                 ' on a background thread. A count of zero or less plays nothing but still raises
                 ' PlayerStop.
