@@ -34,9 +34,9 @@ Partial Class frmAutoUpdater
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader4 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
-        Me.Label3 = New System.Windows.Forms.Label()
+        Me.lblAllUnit = New System.Windows.Forms.Label()
         Me.lblMent = New System.Windows.Forms.Label()
-        Me.lblMemberCount = New System.Windows.Forms.Label()
+        Me.lblFileUnit = New System.Windows.Forms.Label()
         Me.lblAllSize = New System.Windows.Forms.Label()
         Me.lblAll = New System.Windows.Forms.Label()
         Me.lblFileSize = New System.Windows.Forms.Label()
@@ -111,15 +111,15 @@ Partial Class frmAutoUpdater
         Me.ColumnHeader4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ColumnHeader4.Width = 100
         '
-        'Label3
+        'lblAllUnit
         '
-        Me.Label3.BackColor = System.Drawing.Color.Transparent
-        Me.Label3.Location = New System.Drawing.Point(552, 328)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(24, 23)
-        Me.Label3.TabIndex = 9
-        Me.Label3.Text = "KB"
-        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblAllUnit.BackColor = System.Drawing.Color.Transparent
+        Me.lblAllUnit.Location = New System.Drawing.Point(552, 328)
+        Me.lblAllUnit.Name = "lblAllUnit"
+        Me.lblAllUnit.Size = New System.Drawing.Size(24, 23)
+        Me.lblAllUnit.TabIndex = 9
+        Me.lblAllUnit.Text = "KB"
+        Me.lblAllUnit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblMent
         '
@@ -132,15 +132,15 @@ Partial Class frmAutoUpdater
         Me.lblMent.Text = "자동업데이터"
         Me.lblMent.TextAlign = System.Drawing.ContentAlignment.BottomLeft
         '
-        'lblMemberCount
+        'lblFileUnit
         '
-        Me.lblMemberCount.BackColor = System.Drawing.Color.Transparent
-        Me.lblMemberCount.Location = New System.Drawing.Point(552, 304)
-        Me.lblMemberCount.Name = "lblMemberCount"
-        Me.lblMemberCount.Size = New System.Drawing.Size(24, 23)
-        Me.lblMemberCount.TabIndex = 5
-        Me.lblMemberCount.Text = "KB"
-        Me.lblMemberCount.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblFileUnit.BackColor = System.Drawing.Color.Transparent
+        Me.lblFileUnit.Location = New System.Drawing.Point(552, 304)
+        Me.lblFileUnit.Name = "lblFileUnit"
+        Me.lblFileUnit.Size = New System.Drawing.Size(24, 23)
+        Me.lblFileUnit.TabIndex = 5
+        Me.lblFileUnit.Text = "KB"
+        Me.lblFileUnit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblAllSize
         '
@@ -231,9 +231,9 @@ Partial Class frmAutoUpdater
         Me.Controls.Add(Me.pgbAll)
         Me.Controls.Add(Me.pgbFile)
         Me.Controls.Add(Me.lvUpdateFiles)
-        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.lblAllUnit)
         Me.Controls.Add(Me.lblMent)
-        Me.Controls.Add(Me.lblMemberCount)
+        Me.Controls.Add(Me.lblFileUnit)
         Me.Controls.Add(Me.lblAllSize)
         Me.Controls.Add(Me.lblAll)
         Me.Controls.Add(Me.lblFileSize)
@@ -258,9 +258,9 @@ Partial Class frmAutoUpdater
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblAllUnit As System.Windows.Forms.Label
     Friend WithEvents lblMent As System.Windows.Forms.Label
-    Friend WithEvents lblMemberCount As System.Windows.Forms.Label
+    Friend WithEvents lblFileUnit As System.Windows.Forms.Label
     Friend WithEvents lblAllSize As System.Windows.Forms.Label
     Friend WithEvents lblAll As System.Windows.Forms.Label
     Friend WithEvents lblFileSize As System.Windows.Forms.Label

@@ -64,7 +64,7 @@ Public Class frmAutoUpdater
         End Try
     End Sub
 
-    Private Sub frmLogin_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub frmAutoUpdater_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         Call ReleaseCapture()
         Call SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
