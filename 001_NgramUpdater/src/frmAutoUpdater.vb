@@ -228,8 +228,7 @@ Public Class frmAutoUpdater
 
     Private Sub SmartUpdateStart()
         '다운로드는 이 백그라운드 스레드에서, 화면 변경은 Me.Invoke 로 UI 스레드에서 한다
-        Dim ui As New sbUpdateInfo(AddressOf SmartUpdateUpdate)
-        ui.Invoke()
+        SmartUpdateUpdate()
     End Sub
 
     Private Sub SmartUpdateUpdate()
@@ -253,7 +252,7 @@ Public Class frmAutoUpdater
 
                                                strName = lvItem.SubItems.Item(0).Text
                                                strPath = lvItem.SubItems.Item(2).Text
-                                               intSize = CInt((lvItem.SubItems.Item(3).Text).ToString.Replace("KB", "").ToString)
+                                               intSize = CInt(lvItem.SubItems.Item(3).Text.Replace("KB", ""))
 
                                                Me.lblMent.Text = strName & "을(를) 다운로드 중입니다. (" & intCount & "/" & Me.lvUpdateFiles.Items.Count & ")"
                                                Me.lblFileSize.Text = "0"
