@@ -79,8 +79,7 @@ Public Module DF_SOUND
             ' loop ends.
             If PlayStatus Then
                 PlayStatus = False
-                Dim intPlay As String = Nothing
-                PlaySound(intPlay, 0)
+                PlaySound(Nothing, 0)
             Else
                 RaiseEvent PlayerStop()
             End If

@@ -88,10 +88,10 @@ Public Class NControlMiniButton
     End Property
 
     Private Sub NControlMiniButton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Only values above 27, the last image index, are clamped here. Values set after Load are
-        ' used as given, so they must stay within 0 to 27.
-        If Buttons > 27 Then
-            Buttons = 27
+        ' Only values above TypeListAbsent (27), the last image index, are clamped here. Values set
+        ' after Load are used as given, so they must stay within 0 to 27.
+        If Buttons > ButonTypeText.TypeListAbsent Then
+            Buttons = ButonTypeText.TypeListAbsent
         End If
 
         FormLoadComplete = True
